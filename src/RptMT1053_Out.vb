@@ -29,9 +29,7 @@ Public Class RptMT1053_Out
     Private mintPage As Integer                     '頁
     Private mbln1LinePrint As Boolean               '次行印刷フラグ
     ''' <summary>
-    ''' The row FetchData read most recently. GrpFTENPO_Format takes the store code for its footer
-    ''' lookup from this row, so the footer prints the store of whatever row this holds at the
-    ''' moment the footer is formatted.
+    ''' The row FetchData read most recently.
     ''' </summary>
     Private mRow_Main As DataRow
 
@@ -751,7 +749,6 @@ Public Class RptMT1053_Out
             Exit Sub
         End If
 
-        ' This row is kept in the field because GrpFTENPO_Format reads it later.
         mRow_Main = gdtbMain.Rows(mintI)
 
         ' The title is written again on every record.
@@ -1781,9 +1778,10 @@ Public Class RptMT1053_Out
         'M_KAI
         Dim obj(1) As Object
         Dim Row As DataRow
-        ' The store code comes from mRow_Main, not from the group's own data. The total row of
-        ' that store, with type 99999, is the one that is read.
-        obj(0) = mRow_Main.Item("TENPO")
+        ' The store code comes from txtTENPO_KEY, the key of the last detail row printed, which is
+        ' the store this footer closes (mRow_Main already holds the next store's row when the
+        ' engine fetches ahead). The total row of that store, with type 99999, is the one read.
+        obj(0) = CInt(Me.txtTENPO_KEY.Text)
         obj(1) = 99999
 
         Row = gdtbKyaku.Rows.Find(obj)
@@ -1800,7 +1798,7 @@ Public Class RptMT1053_Out
 
         Dim object1(1) As Object
         Dim Row1 As DataRow
-        object1(0) = mRow_Main.Item("TENPO")
+        object1(0) = CInt(Me.txtTENPO_KEY.Text)
         object1(1) = 99999
 
         Row1 = gdtbKyaku.Rows.Find(object1)
@@ -1815,7 +1813,7 @@ Public Class RptMT1053_Out
 
         Dim object9(1) As Object
         Dim Row9 As DataRow
-        object9(0) = mRow_Main.Item("TENPO")
+        object9(0) = CInt(Me.txtTENPO_KEY.Text)
         object9(1) = 99999
 
         Row9 = gdtbKyaku.Rows.Find(object9)
@@ -1830,7 +1828,7 @@ Public Class RptMT1053_Out
 
         Dim object8(1) As Object
         Dim Row8 As DataRow
-        object8(0) = mRow_Main.Item("TENPO")
+        object8(0) = CInt(Me.txtTENPO_KEY.Text)
         object8(1) = 99999
 
         Row8 = gdtbKyaku.Rows.Find(object8)
@@ -1845,7 +1843,7 @@ Public Class RptMT1053_Out
 
         Dim object7(1) As Object
         Dim Row7 As DataRow
-        object7(0) = mRow_Main.Item("TENPO")
+        object7(0) = CInt(Me.txtTENPO_KEY.Text)
         object7(1) = 99999
 
         Row7 = gdtbKyaku.Rows.Find(object7)
@@ -1860,7 +1858,7 @@ Public Class RptMT1053_Out
 
         Dim object6(1) As Object
         Dim Row6 As DataRow
-        object6(0) = mRow_Main.Item("TENPO")
+        object6(0) = CInt(Me.txtTENPO_KEY.Text)
         object6(1) = 99999
 
         Row6 = gdtbKyaku.Rows.Find(object6)
@@ -1875,7 +1873,7 @@ Public Class RptMT1053_Out
 
         Dim object5(1) As Object
         Dim Row5 As DataRow
-        object5(0) = mRow_Main.Item("TENPO")
+        object5(0) = CInt(Me.txtTENPO_KEY.Text)
         object5(1) = 99999
 
         Row5 = gdtbKyaku.Rows.Find(object5)
@@ -1890,7 +1888,7 @@ Public Class RptMT1053_Out
 
         Dim object4(1) As Object
         Dim Row4 As DataRow
-        object4(0) = mRow_Main.Item("TENPO")
+        object4(0) = CInt(Me.txtTENPO_KEY.Text)
         object4(1) = 99999
 
         Row4 = gdtbKyaku.Rows.Find(object4)
@@ -1904,7 +1902,7 @@ Public Class RptMT1053_Out
 
         Dim object3(1) As Object
         Dim Row3 As DataRow
-        object3(0) = mRow_Main.Item("TENPO")
+        object3(0) = CInt(Me.txtTENPO_KEY.Text)
         object3(1) = 99999
 
         Row3 = gdtbKyaku.Rows.Find(object3)
@@ -1919,7 +1917,7 @@ Public Class RptMT1053_Out
 
         Dim object2(1) As Object
         Dim Row2 As DataRow
-        object2(0) = mRow_Main.Item("TENPO")
+        object2(0) = CInt(Me.txtTENPO_KEY.Text)
         object2(1) = 99999
 
 
@@ -1935,7 +1933,7 @@ Public Class RptMT1053_Out
 
         Dim object1_1(1) As Object
         Dim Row1_1 As DataRow
-        object1_1(0) = mRow_Main.Item("TENPO")
+        object1_1(0) = CInt(Me.txtTENPO_KEY.Text)
         object1_1(1) = 99999
 
         Row1_1 = gdtbKyaku.Rows.Find(object1_1)
@@ -1950,7 +1948,7 @@ Public Class RptMT1053_Out
 
         Dim object_11(1) As Object
         Dim Row_11 As DataRow
-        object_11(0) = mRow_Main.Item("TENPO")
+        object_11(0) = CInt(Me.txtTENPO_KEY.Text)
         object_11(1) = 99999
 
         Row_11 = gdtbKyaku.Rows.Find(object_11)

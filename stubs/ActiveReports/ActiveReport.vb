@@ -56,6 +56,7 @@ Public Class ActiveReport
         Dim lstHeader = Sections.OfType(Of GroupHeader).Where(Function(s) s.DataField <> "").ToList
         ' ヘッダーとフッターは位置で対になる（一番外側のヘッダーと一番外側のフッター）
         Dim lstFooter = Sections.OfType(Of GroupFooter).Reverse.ToList
+        Dim objDetail = Sections.OfType(Of Detail).First
         Dim dicBefore As Dictionary(Of String, Object) = Nothing
 
         mobjPage = New Document.Page
@@ -77,7 +78,7 @@ Public Class ActiveReport
                 lstHeader(intIdx).mintGroupStartPage = Document.Pages.Count
                 subPrint(lstHeader(intIdx), dicValue)
             Next
-            subPrint(Sections.OfType(Of Detail).First, dicValue)
+            subPrint(objDetail, dicValue)
             dicBefore = dicValue
         Loop
         If dicBefore IsNot Nothing Then subClose(lstFooter, 0, dicBefore)

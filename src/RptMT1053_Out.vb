@@ -1462,15 +1462,15 @@ Public Class RptMT1053_Out
 
         '印字指示書より
         Dim mintToTxt As Integer = 0              '各項目Toテキストボックス数
-        Dim mintCntTo As Integer = 0              '検索条件Toテキストボックス数
-        ' Slot 0 is never filled. Each flagged item grows the array by one, so slot n holds the
-        ' n-th flagged item in loop order, not item number n.
+        Dim mintCntTo As Integer = 0              '検索条件の格納位置（項目番号）
+        ' Slot 0 is never filled. Slot n holds item number n; slots of unflagged items stay empty.
         Dim gData(0) As FromToData
 
         ' The loop covers 15 items, so gudt項目Data must have entries 1 to 15.
         For j As Integer = 1 To 15    '08/11/07ロングテール・分類範囲対応
             '各項目のテキストの数分
             With gFrmプリント範囲
+                mintCntTo = j - 1   '各ケースの += 1 で項目番号 j の位置へ格納する
                 Select Case j
                     Case 1
                         If .gudt項目Data(j).mintFlag = 1 Then
@@ -1608,8 +1608,8 @@ Public Class RptMT1053_Out
                                 lbl1Kara.Visible = True
                                 lbl1To.Visible = True
                                 ' The slot read here is fixed per case (slot 1 in this case),
-                                ' whichever mintUpCount is current. Slot numbers come from the
-                                ' first pass, where slot n is the n-th flagged item.
+                                ' whichever mintUpCount is current. In the first pass slot n holds
+                                ' item number n.
                                 lbl1To.Text = gData(1).strTo
                             End If
                             lbl1.Visible = True

@@ -728,7 +728,7 @@ Public Class RptMT1053_Out
     ''' table needs a two-column primary key in that order; Find throws when a table has no primary
     ''' key.
     ''' </summary>
-    Private Sub RptMT1053_Out2_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles MyBase.FetchData
+    Private Sub RptMT1053_Out_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles MyBase.FetchData
 
         Dim iMaxCol As Integer = gdtbMain.Columns.Count
         Dim lngInpCnt As Decimal

@@ -19,7 +19,6 @@ Public Class RptMT1053_Out
     ''' <summary>
     ''' Band counter for Detail_Format: an even value shades the row. DataInitialize and
     ''' GrpFTENPO_Format both set it back to 0, so the first detail row of every store is shaded.
-    ''' FetchData declares its own local i, which hides this field inside that method.
     ''' </summary>
     Private i As Integer = 1
     Private mintGyo As Integer                      '行
@@ -730,10 +729,8 @@ Public Class RptMT1053_Out
     ''' </summary>
     Private Sub RptMT1053_Out_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles MyBase.FetchData
 
-        Dim iMaxCol As Integer = gdtbMain.Columns.Count
         Dim lngInpCnt As Decimal
         Dim lngSum_R_MEM As Decimal
-        Dim i As Integer = 0
         Dim key(1) As Object
         Dim objRow(1) As Object
         Dim Row As DataRow
@@ -1461,7 +1458,6 @@ Public Class RptMT1053_Out
     Private Sub sub検索条件設定処理()
 
         '印字指示書より
-        Dim mintToTxt As Integer = 0              '各項目Toテキストボックス数
         Dim mintCntTo As Integer = 0              '検索条件の格納位置（項目番号）
         ' Slot 0 is never filled. Slot n holds item number n; slots of unflagged items stay empty.
         Dim gData(0) As FromToData

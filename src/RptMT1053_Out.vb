@@ -20,7 +20,7 @@ Public Class RptMT1053_Out
     ''' Band counter for Detail_Format: an even value shades the row. DataInitialize and
     ''' GrpFTENPO_Format both set it back to 0, so the first detail row of every store is shaded.
     ''' </summary>
-    Private i As Integer = 1
+    Private mint明細行 As Integer = 1                '明細行カウンタ
     Private mintGyo As Integer                      '行
     Private mintDataMax As Integer                  'データ数（店舗数）
     Private mintDitailMax As Integer                'データ数(行数)
@@ -698,7 +698,7 @@ Public Class RptMT1053_Out
         Fields.Add("TENPO_CD")
         Fields.Add("TENPO_NM")
         ' Sets the class band counter back to 0 so the first detail row printed is shaded.
-        i = 0
+        mint明細行 = 0
         mintPage = 0                            'ページ数
         mintGyo = 0
         mbln1LinePrint = True
@@ -1333,15 +1333,15 @@ Public Class RptMT1053_Out
     Private Sub Detail_Format(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Detail.Format
         Me.Detail.AddBookmark("(店舗：" & Me.txtTENPO_KEY.Text & ")" & Me.lblH_TENPO_NM.Text & "\" & _
                                       "(年齢：" & Me.txtTYPE_NM.Text & ")")
-        ' Rows alternate by i: 0 shaded, 1 plain, 2 shaded.
-        If i Mod 2 = 0 Then
+        ' Rows alternate by mint明細行: 0 shaded, 1 plain, 2 shaded.
+        If mint明細行 Mod 2 = 0 Then
             Me.Detail.BackColor = System.Drawing.Color.Gainsboro
         Else
             ' Nothing gives an empty color, so the row has no fill of its own.
             Me.Detail.BackColor = Nothing
         End If
-        ' i is incremented after use, so the next row gets the other shade.
-        i = i + 1
+        ' mint明細行 is incremented after use, so the next row gets the other shade.
+        mint明細行 = mint明細行 + 1
     End Sub
 
     ''' <summary>
@@ -1956,11 +1956,11 @@ Public Class RptMT1053_Out
             lngSum_R_MEM += CDec(Row_11.Item("M_KYAKU"))
         End If
 
-        ' Twelve-month total of the footer months. i is set back to 0 right after, so the next
-        ' store's first detail row is shaded.
+        ' Twelve-month total of the footer months. mint明細行 is set back to 0 right after, so the
+        ' next store's first detail row is shaded.
         txtTENPO_M_KAI_SUM.Text = Format(lngSum_R_MEM, "###,###,##0")
         '明細行カウンタを初期化
-        i = 0
+        mint明細行 = 0
 
 
     End Sub

@@ -1763,14 +1763,13 @@ Public Class RptMT1053_Out
 
     ''' <summary>
     ''' Store footer. It prints the store's visit counts month by month from gdtbKyaku's row keyed
-    ''' (TENPO, 99999), then their twelve-month total. The variable named lngSum_R_MEM sums the
-    ''' M_KYAKU columns here, not member counts. Every month block repeats the same Find with the
-    ''' same key, so all of them see the same row or all see none.
+    ''' (TENPO, 99999), then their twelve-month total, summed in lngInpCnt as in FetchData. Every
+    ''' month block repeats the same Find with the same key, so all of them see the same row or all
+    ''' see none.
     ''' </summary>
     Private Sub GrpFTENPO_Format(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GrpFTENPO.Format
         '店舗合計の来店回数
-        Dim lngSum_R_MEM As Decimal = 0
-        lngSum_R_MEM = 0
+        Dim lngInpCnt As Decimal = 0
         'M_KAI
         Dim obj(1) As Object
         Dim Row As DataRow
@@ -1785,10 +1784,10 @@ Public Class RptMT1053_Out
         ' shows zeros.
         If Row Is Nothing Then
             txtTENPO_M_KAI_11.Text = Format(0, "###,###,##0")
-            lngSum_R_MEM += 0
+            lngInpCnt += 0
         Else
             txtTENPO_M_KAI_11.Text = Format(Row.Item("M_KYAKU_11"), "###,###,##0")
-            lngSum_R_MEM += CDec(Row.Item("M_KYAKU_11"))
+            lngInpCnt += CDec(Row.Item("M_KYAKU_11"))
         End If
 
 
@@ -1800,10 +1799,10 @@ Public Class RptMT1053_Out
         Row1 = gdtbKyaku.Rows.Find(object1)
         If Row1 Is Nothing Then
             txtTENPO_M_KAI_10.Text = Format(0, "###,###,##0")
-            lngSum_R_MEM += 0
+            lngInpCnt += 0
         Else
             txtTENPO_M_KAI_10.Text = Format(Row1.Item("M_KYAKU_10"), "###,###,##0")
-            lngSum_R_MEM += CDec(Row1.Item("M_KYAKU_10"))
+            lngInpCnt += CDec(Row1.Item("M_KYAKU_10"))
         End If
 
 
@@ -1815,10 +1814,10 @@ Public Class RptMT1053_Out
         Row9 = gdtbKyaku.Rows.Find(object9)
         If Row9 Is Nothing Then
             txtTENPO_M_KAI_9.Text = Format(0, "###,###,##0")
-            lngSum_R_MEM += 0
+            lngInpCnt += 0
         Else
             txtTENPO_M_KAI_9.Text = Format(Row9.Item("M_KYAKU_9"), "###,###,##0")
-            lngSum_R_MEM += CDec(Row9.Item("M_KYAKU_9"))
+            lngInpCnt += CDec(Row9.Item("M_KYAKU_9"))
         End If
 
 
@@ -1830,10 +1829,10 @@ Public Class RptMT1053_Out
         Row8 = gdtbKyaku.Rows.Find(object8)
         If Row8 Is Nothing Then
             txtTENPO_M_KAI_8.Text = Format(0, "###,###,##0")
-            lngSum_R_MEM += 0
+            lngInpCnt += 0
         Else
             txtTENPO_M_KAI_8.Text = Format(Row8.Item("M_KYAKU_8"), "###,###,##0")
-            lngSum_R_MEM += CDec(Row8.Item("M_KYAKU_8"))
+            lngInpCnt += CDec(Row8.Item("M_KYAKU_8"))
         End If
 
 
@@ -1845,10 +1844,10 @@ Public Class RptMT1053_Out
         Row7 = gdtbKyaku.Rows.Find(object7)
         If Row7 Is Nothing Then
             txtTENPO_M_KAI_7.Text = Format(0, "###,###,##0")
-            lngSum_R_MEM += 0
+            lngInpCnt += 0
         Else
             txtTENPO_M_KAI_7.Text = Format(Row7.Item("M_KYAKU_7"), "###,###,##0")
-            lngSum_R_MEM += CDec(Row7.Item("M_KYAKU_7"))
+            lngInpCnt += CDec(Row7.Item("M_KYAKU_7"))
         End If
 
 
@@ -1860,10 +1859,10 @@ Public Class RptMT1053_Out
         Row6 = gdtbKyaku.Rows.Find(object6)
         If Row6 Is Nothing Then
             txtTENPO_M_KAI_6.Text = Format(0, "###,###,##0")
-            lngSum_R_MEM += 0
+            lngInpCnt += 0
         Else
             txtTENPO_M_KAI_6.Text = Format(Row6.Item("M_KYAKU_6"), "###,###,##0")
-            lngSum_R_MEM += CDec(Row6.Item("M_KYAKU_6"))
+            lngInpCnt += CDec(Row6.Item("M_KYAKU_6"))
         End If
 
 
@@ -1875,10 +1874,10 @@ Public Class RptMT1053_Out
         Row5 = gdtbKyaku.Rows.Find(object5)
         If Row5 Is Nothing Then
             txtTENPO_M_KAI_5.Text = Format(0, "###,###,##0")
-            lngSum_R_MEM += 0
+            lngInpCnt += 0
         Else
             txtTENPO_M_KAI_5.Text = Format(Row5.Item("M_KYAKU_5"), "###,###,##0")
-            lngSum_R_MEM += CDec(Row5.Item("M_KYAKU_5"))
+            lngInpCnt += CDec(Row5.Item("M_KYAKU_5"))
         End If
 
 
@@ -1890,10 +1889,10 @@ Public Class RptMT1053_Out
         Row4 = gdtbKyaku.Rows.Find(object4)
         If Row4 Is Nothing Then
             txtTENPO_M_KAI_4.Text = Format(0, "###,###,##0")
-            lngSum_R_MEM += 0
+            lngInpCnt += 0
         Else
             txtTENPO_M_KAI_4.Text = Format(Row4.Item("M_KYAKU_4"), "###,###,##0")
-            lngSum_R_MEM += CDec(Row4.Item("M_KYAKU_4"))
+            lngInpCnt += CDec(Row4.Item("M_KYAKU_4"))
         End If
 
         Dim object3(1) As Object
@@ -1904,10 +1903,10 @@ Public Class RptMT1053_Out
         Row3 = gdtbKyaku.Rows.Find(object3)
         If Row3 Is Nothing Then
             txtTENPO_M_KAI_3.Text = Format(0, "###,###,##0")
-            lngSum_R_MEM += 0
+            lngInpCnt += 0
         Else
             txtTENPO_M_KAI_3.Text = Format(Row3.Item("M_KYAKU_3"), "###,###,##0")
-            lngSum_R_MEM += CDec(Row3.Item("M_KYAKU_3"))
+            lngInpCnt += CDec(Row3.Item("M_KYAKU_3"))
         End If
 
 
@@ -1920,10 +1919,10 @@ Public Class RptMT1053_Out
         Row2 = gdtbKyaku.Rows.Find(object2)
         If Row2 Is Nothing Then
             txtTENPO_M_KAI_2.Text = Format(0, "###,###,##0")
-            lngSum_R_MEM += 0
+            lngInpCnt += 0
         Else
             txtTENPO_M_KAI_2.Text = Format(Row2.Item("M_KYAKU_2"), "###,###,##0")
-            lngSum_R_MEM += CDec(Row2.Item("M_KYAKU_2"))
+            lngInpCnt += CDec(Row2.Item("M_KYAKU_2"))
         End If
 
 
@@ -1935,10 +1934,10 @@ Public Class RptMT1053_Out
         Row1_1 = gdtbKyaku.Rows.Find(object1_1)
         If Row1_1 Is Nothing Then
             txtTENPO_M_KAI_1.Text = Format(0, "###,###,##0")
-            lngSum_R_MEM += 0
+            lngInpCnt += 0
         Else
             txtTENPO_M_KAI_1.Text = Format(Row1_1.Item("M_KYAKU_1"), "###,###,##0")
-            lngSum_R_MEM += CDec(Row1_1.Item("M_KYAKU_1"))
+            lngInpCnt += CDec(Row1_1.Item("M_KYAKU_1"))
         End If
 
 
@@ -1950,15 +1949,15 @@ Public Class RptMT1053_Out
         Row_11 = gdtbKyaku.Rows.Find(object_11)
         If Row_11 Is Nothing Then
             txtTENPO_M_KAI.Text = Format(0, "###,###,##0")
-            lngSum_R_MEM += 0
+            lngInpCnt += 0
         Else
             txtTENPO_M_KAI.Text = Format(Row_11.Item("M_KYAKU"), "###,###,##0")
-            lngSum_R_MEM += CDec(Row_11.Item("M_KYAKU"))
+            lngInpCnt += CDec(Row_11.Item("M_KYAKU"))
         End If
 
         ' Twelve-month total of the footer months. mint明細行 is set back to 0 right after, so the
         ' next store's first detail row is shaded.
-        txtTENPO_M_KAI_SUM.Text = Format(lngSum_R_MEM, "###,###,##0")
+        txtTENPO_M_KAI_SUM.Text = Format(lngInpCnt, "###,###,##0")
         '明細行カウンタを初期化
         mint明細行 = 0
 

@@ -1790,169 +1790,136 @@ Public Class RptMT1053_Out
             lngInpCnt += CDec(Row.Item("M_KYAKU_11"))
         End If
 
+        obj(0) = CInt(Me.txtTENPO_KEY.Text)
+        obj(1) = 99999
 
-        Dim object1(1) As Object
-        Dim Row1 As DataRow
-        object1(0) = CInt(Me.txtTENPO_KEY.Text)
-        object1(1) = 99999
-
-        Row1 = gdtbKyaku.Rows.Find(object1)
-        If Row1 Is Nothing Then
+        Row = gdtbKyaku.Rows.Find(obj)
+        If Row Is Nothing Then
             txtTENPO_M_KAI_10.Text = Format(0, "###,###,##0")
             lngInpCnt += 0
         Else
-            txtTENPO_M_KAI_10.Text = Format(Row1.Item("M_KYAKU_10"), "###,###,##0")
-            lngInpCnt += CDec(Row1.Item("M_KYAKU_10"))
+            txtTENPO_M_KAI_10.Text = Format(Row.Item("M_KYAKU_10"), "###,###,##0")
+            lngInpCnt += CDec(Row.Item("M_KYAKU_10"))
         End If
 
+        obj(0) = CInt(Me.txtTENPO_KEY.Text)
+        obj(1) = 99999
 
-        Dim object9(1) As Object
-        Dim Row9 As DataRow
-        object9(0) = CInt(Me.txtTENPO_KEY.Text)
-        object9(1) = 99999
-
-        Row9 = gdtbKyaku.Rows.Find(object9)
-        If Row9 Is Nothing Then
+        Row = gdtbKyaku.Rows.Find(obj)
+        If Row Is Nothing Then
             txtTENPO_M_KAI_9.Text = Format(0, "###,###,##0")
             lngInpCnt += 0
         Else
-            txtTENPO_M_KAI_9.Text = Format(Row9.Item("M_KYAKU_9"), "###,###,##0")
-            lngInpCnt += CDec(Row9.Item("M_KYAKU_9"))
+            txtTENPO_M_KAI_9.Text = Format(Row.Item("M_KYAKU_9"), "###,###,##0")
+            lngInpCnt += CDec(Row.Item("M_KYAKU_9"))
         End If
 
+        obj(0) = CInt(Me.txtTENPO_KEY.Text)
+        obj(1) = 99999
 
-        Dim object8(1) As Object
-        Dim Row8 As DataRow
-        object8(0) = CInt(Me.txtTENPO_KEY.Text)
-        object8(1) = 99999
-
-        Row8 = gdtbKyaku.Rows.Find(object8)
-        If Row8 Is Nothing Then
+        Row = gdtbKyaku.Rows.Find(obj)
+        If Row Is Nothing Then
             txtTENPO_M_KAI_8.Text = Format(0, "###,###,##0")
             lngInpCnt += 0
         Else
-            txtTENPO_M_KAI_8.Text = Format(Row8.Item("M_KYAKU_8"), "###,###,##0")
-            lngInpCnt += CDec(Row8.Item("M_KYAKU_8"))
+            txtTENPO_M_KAI_8.Text = Format(Row.Item("M_KYAKU_8"), "###,###,##0")
+            lngInpCnt += CDec(Row.Item("M_KYAKU_8"))
         End If
 
+        obj(0) = CInt(Me.txtTENPO_KEY.Text)
+        obj(1) = 99999
 
-        Dim object7(1) As Object
-        Dim Row7 As DataRow
-        object7(0) = CInt(Me.txtTENPO_KEY.Text)
-        object7(1) = 99999
-
-        Row7 = gdtbKyaku.Rows.Find(object7)
-        If Row7 Is Nothing Then
+        Row = gdtbKyaku.Rows.Find(obj)
+        If Row Is Nothing Then
             txtTENPO_M_KAI_7.Text = Format(0, "###,###,##0")
             lngInpCnt += 0
         Else
-            txtTENPO_M_KAI_7.Text = Format(Row7.Item("M_KYAKU_7"), "###,###,##0")
-            lngInpCnt += CDec(Row7.Item("M_KYAKU_7"))
+            txtTENPO_M_KAI_7.Text = Format(Row.Item("M_KYAKU_7"), "###,###,##0")
+            lngInpCnt += CDec(Row.Item("M_KYAKU_7"))
         End If
 
+        obj(0) = CInt(Me.txtTENPO_KEY.Text)
+        obj(1) = 99999
 
-        Dim object6(1) As Object
-        Dim Row6 As DataRow
-        object6(0) = CInt(Me.txtTENPO_KEY.Text)
-        object6(1) = 99999
-
-        Row6 = gdtbKyaku.Rows.Find(object6)
-        If Row6 Is Nothing Then
+        Row = gdtbKyaku.Rows.Find(obj)
+        If Row Is Nothing Then
             txtTENPO_M_KAI_6.Text = Format(0, "###,###,##0")
             lngInpCnt += 0
         Else
-            txtTENPO_M_KAI_6.Text = Format(Row6.Item("M_KYAKU_6"), "###,###,##0")
-            lngInpCnt += CDec(Row6.Item("M_KYAKU_6"))
+            txtTENPO_M_KAI_6.Text = Format(Row.Item("M_KYAKU_6"), "###,###,##0")
+            lngInpCnt += CDec(Row.Item("M_KYAKU_6"))
         End If
 
+        obj(0) = CInt(Me.txtTENPO_KEY.Text)
+        obj(1) = 99999
 
-        Dim object5(1) As Object
-        Dim Row5 As DataRow
-        object5(0) = CInt(Me.txtTENPO_KEY.Text)
-        object5(1) = 99999
-
-        Row5 = gdtbKyaku.Rows.Find(object5)
-        If Row5 Is Nothing Then
+        Row = gdtbKyaku.Rows.Find(obj)
+        If Row Is Nothing Then
             txtTENPO_M_KAI_5.Text = Format(0, "###,###,##0")
             lngInpCnt += 0
         Else
-            txtTENPO_M_KAI_5.Text = Format(Row5.Item("M_KYAKU_5"), "###,###,##0")
-            lngInpCnt += CDec(Row5.Item("M_KYAKU_5"))
+            txtTENPO_M_KAI_5.Text = Format(Row.Item("M_KYAKU_5"), "###,###,##0")
+            lngInpCnt += CDec(Row.Item("M_KYAKU_5"))
         End If
 
+        obj(0) = CInt(Me.txtTENPO_KEY.Text)
+        obj(1) = 99999
 
-        Dim object4(1) As Object
-        Dim Row4 As DataRow
-        object4(0) = CInt(Me.txtTENPO_KEY.Text)
-        object4(1) = 99999
-
-        Row4 = gdtbKyaku.Rows.Find(object4)
-        If Row4 Is Nothing Then
+        Row = gdtbKyaku.Rows.Find(obj)
+        If Row Is Nothing Then
             txtTENPO_M_KAI_4.Text = Format(0, "###,###,##0")
             lngInpCnt += 0
         Else
-            txtTENPO_M_KAI_4.Text = Format(Row4.Item("M_KYAKU_4"), "###,###,##0")
-            lngInpCnt += CDec(Row4.Item("M_KYAKU_4"))
+            txtTENPO_M_KAI_4.Text = Format(Row.Item("M_KYAKU_4"), "###,###,##0")
+            lngInpCnt += CDec(Row.Item("M_KYAKU_4"))
         End If
 
-        Dim object3(1) As Object
-        Dim Row3 As DataRow
-        object3(0) = CInt(Me.txtTENPO_KEY.Text)
-        object3(1) = 99999
+        obj(0) = CInt(Me.txtTENPO_KEY.Text)
+        obj(1) = 99999
 
-        Row3 = gdtbKyaku.Rows.Find(object3)
-        If Row3 Is Nothing Then
+        Row = gdtbKyaku.Rows.Find(obj)
+        If Row Is Nothing Then
             txtTENPO_M_KAI_3.Text = Format(0, "###,###,##0")
             lngInpCnt += 0
         Else
-            txtTENPO_M_KAI_3.Text = Format(Row3.Item("M_KYAKU_3"), "###,###,##0")
-            lngInpCnt += CDec(Row3.Item("M_KYAKU_3"))
+            txtTENPO_M_KAI_3.Text = Format(Row.Item("M_KYAKU_3"), "###,###,##0")
+            lngInpCnt += CDec(Row.Item("M_KYAKU_3"))
         End If
 
+        obj(0) = CInt(Me.txtTENPO_KEY.Text)
+        obj(1) = 99999
 
-        Dim object2(1) As Object
-        Dim Row2 As DataRow
-        object2(0) = CInt(Me.txtTENPO_KEY.Text)
-        object2(1) = 99999
-
-
-        Row2 = gdtbKyaku.Rows.Find(object2)
-        If Row2 Is Nothing Then
+        Row = gdtbKyaku.Rows.Find(obj)
+        If Row Is Nothing Then
             txtTENPO_M_KAI_2.Text = Format(0, "###,###,##0")
             lngInpCnt += 0
         Else
-            txtTENPO_M_KAI_2.Text = Format(Row2.Item("M_KYAKU_2"), "###,###,##0")
-            lngInpCnt += CDec(Row2.Item("M_KYAKU_2"))
+            txtTENPO_M_KAI_2.Text = Format(Row.Item("M_KYAKU_2"), "###,###,##0")
+            lngInpCnt += CDec(Row.Item("M_KYAKU_2"))
         End If
 
+        obj(0) = CInt(Me.txtTENPO_KEY.Text)
+        obj(1) = 99999
 
-        Dim object1_1(1) As Object
-        Dim Row1_1 As DataRow
-        object1_1(0) = CInt(Me.txtTENPO_KEY.Text)
-        object1_1(1) = 99999
-
-        Row1_1 = gdtbKyaku.Rows.Find(object1_1)
-        If Row1_1 Is Nothing Then
+        Row = gdtbKyaku.Rows.Find(obj)
+        If Row Is Nothing Then
             txtTENPO_M_KAI_1.Text = Format(0, "###,###,##0")
             lngInpCnt += 0
         Else
-            txtTENPO_M_KAI_1.Text = Format(Row1_1.Item("M_KYAKU_1"), "###,###,##0")
-            lngInpCnt += CDec(Row1_1.Item("M_KYAKU_1"))
+            txtTENPO_M_KAI_1.Text = Format(Row.Item("M_KYAKU_1"), "###,###,##0")
+            lngInpCnt += CDec(Row.Item("M_KYAKU_1"))
         End If
 
+        obj(0) = CInt(Me.txtTENPO_KEY.Text)
+        obj(1) = 99999
 
-        Dim object_11(1) As Object
-        Dim Row_11 As DataRow
-        object_11(0) = CInt(Me.txtTENPO_KEY.Text)
-        object_11(1) = 99999
-
-        Row_11 = gdtbKyaku.Rows.Find(object_11)
-        If Row_11 Is Nothing Then
+        Row = gdtbKyaku.Rows.Find(obj)
+        If Row Is Nothing Then
             txtTENPO_M_KAI.Text = Format(0, "###,###,##0")
             lngInpCnt += 0
         Else
-            txtTENPO_M_KAI.Text = Format(Row_11.Item("M_KYAKU"), "###,###,##0")
-            lngInpCnt += CDec(Row_11.Item("M_KYAKU"))
+            txtTENPO_M_KAI.Text = Format(Row.Item("M_KYAKU"), "###,###,##0")
+            lngInpCnt += CDec(Row.Item("M_KYAKU"))
         End If
 
         ' Twelve-month total of the footer months. mint明細行 is set back to 0 right after, so the
@@ -1960,7 +1927,6 @@ Public Class RptMT1053_Out
         txtTENPO_M_KAI_SUM.Text = Format(lngInpCnt, "###,###,##0")
         '明細行カウンタを初期化
         mint明細行 = 0
-
 
     End Sub
 
